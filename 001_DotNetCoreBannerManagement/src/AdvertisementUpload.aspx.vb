@@ -47,7 +47,7 @@ Partial Public Class AdvertisementUpload
             Ext = Ext.ToLower().Replace(".", "")
 
             Dim fileSize As Integer = Convert.ToInt32(fuBanner.PostedFile.InputStream.Length)
-            Dim imgData As Byte() = New Byte(fileSize) {}
+            Dim imgData As Byte() = New Byte(fileSize - 1) {}
 
             fuBanner.PostedFile.InputStream.Read(imgData, 0, fileSize)
             fuBanner.PostedFile.InputStream.Position = 0
@@ -70,7 +70,7 @@ Partial Public Class AdvertisementUpload
 
             adv.Active = True
 
-            adv.AdvertiserID = Me.ddlAdvertisers.SelectedIndex
+            adv.AdvertiserID = Me.ddlAdvertisers.SelectedValue
             adv.AlternateText = Me.txtAltText.Text
             adv.EndDate = DateTime.ParseExact(Me.txtEndDate.Text, "dd/MM/yyyy", Nothing)
             adv.startDate = DateTime.ParseExact(Me.txtStartDate.Text, "dd/MM/yyyy", Nothing)

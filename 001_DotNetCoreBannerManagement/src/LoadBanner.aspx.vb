@@ -17,6 +17,8 @@ Partial Public Class LoadBanner
         Else
             Response.Clear()
         End If
+
+        Response.End()
     End Sub
 
     Private Sub DisplayAdvertisement(ByVal advertisementId As Integer)
