@@ -8,7 +8,7 @@ dotnet build BannerManagement.slnx
 ./setup-db.sh
 site="$PWD/001_DotNetCoreBannerManagement"
 [ -f /tmp/banner-nginx.pid ] && nginx -p "$site" -c nginx.conf -s stop && sleep 1
-pkill -f "fastcgi-mono-server4.exe /applications=/:$site/src" && sleep 1
+pkill -f "fastcgi-mono-server4.exe .*/socket=tcp:127.0.0.1:9000" && sleep 1
 nohup fastcgi-mono-server4 /applications=/:"$site/src" /socket=tcp:127.0.0.1:9000 > /tmp/banner-fastcgi.log 2>&1 &
 until (exec 3<>/dev/tcp/127.0.0.1/9000) 2>/dev/null; do sleep 1; done
 nginx -p "$site" -c nginx.conf
