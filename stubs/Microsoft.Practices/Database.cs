@@ -13,7 +13,7 @@ namespace Microsoft.Practices.EnterpriseLibrary.Data
 
         private readonly string connectionString;
 
-        public Database(string connectionString, DbProviderFactory factory)
+        internal Database(string connectionString, DbProviderFactory factory)
         {
             this.connectionString = connectionString;
             this.factory = factory;
@@ -42,7 +42,7 @@ namespace Microsoft.Practices.EnterpriseLibrary.Data
             return command.Parameters[name].Value;
         }
 
-        public DbConnection CreateConnection()
+        internal DbConnection CreateConnection()
         {
             DbConnection connection = factory.CreateConnection();
             connection.ConnectionString = connectionString;
