@@ -33,6 +33,7 @@ namespace DotNetCore.BannerManagement.Tests
             Assert.False(read.Active);
             Assert.Equal("http://example.invalid/other", read.URL);
             Assert.Null(read.EndDate);
+            Assert.Equal(7, read.ImageID);
 
             repository.Remove(ad.ID);
             Assert.Null(repository.Getdnc_AdvertisementByID(ad.ID));

@@ -54,6 +54,12 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 				domain_pelrodor_Advertisement.ID = reader.GetInt32(ordinal_ID);
 			}
 							
+			int ordinal_ImageID = reader.GetOrdinal("ImageID");
+			if(!reader.IsDBNull(ordinal_ImageID))
+			{
+				domain_pelrodor_Advertisement.ImageID = reader.GetInt32(ordinal_ImageID);
+			}
+							
 			int ordinal_Name = reader.GetOrdinal("Name");
 			if(!reader.IsDBNull(ordinal_Name))
 			{
