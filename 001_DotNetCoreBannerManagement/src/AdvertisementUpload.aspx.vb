@@ -38,11 +38,11 @@ Partial Public Class AdvertisementUpload
     Protected Sub btnUpload_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload.Click
 
 
-        If Me.fuBanner.PostedFile Is Nothing Then
+        If Not Me.fuBanner.HasFile Then
         Else
 
             Dim Path As String = fuBanner.PostedFile.FileName
-            Dim Ext As String = Path.Substring(Path.LastIndexOf("."))
+            Dim Ext As String = Path.Substring(Path.LastIndexOf(".") + 1)
 
             Ext = Ext.ToLower().Replace(".", "")
 
@@ -61,6 +61,7 @@ Partial Public Class AdvertisementUpload
             img.Name = Me.txtName.Text
             img.Width = imgtest.Width
             img.Height = imgtest.Height
+            imgtest.Dispose()
             manager.InsertImage(img)
 
 

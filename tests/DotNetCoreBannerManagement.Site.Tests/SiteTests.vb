@@ -46,18 +46,24 @@ Public Class SiteTests
 
         Dim page As String = client.GetStringAsync("AdvertisementUpload.aspx").Result
         Assert.Contains("<option value=""" & advertiser.ID & """>Uploader</option>", page)
-        Dim form As New MultipartFormDataContent()
-        For Each hidden As String In {"__VIEWSTATE", "__EVENTVALIDATION"}
-            form.Add(New StringContent(Regex.Match(page, "id=""" & hidden & """ value=""([^""]*)""").Groups(1).Value), hidden)
-        Next
         Dim fields As New Dictionary(Of String, String) From {
             {"ddlAdvertisers", advertiser.ID.ToString()}, {"txtName", "Uploaded"}, {"txtAltText", "Uploaded banner"},
             {"txtURL", "http://example.invalid/uploaded"}, {"txtStartDate", "01/02/2020"}, {"txtEndDate", "31/12/2030"}, {"btnUpload", "Upload"}}
-        For Each field As KeyValuePair(Of String, String) In fields
-            form.Add(New StringContent(field.Value), field.Key)
+        ' First with no file chosen, as a browser sends it, which stores nothing; then a file whose name has no dot.
+        For Each fileName As String In {"", "banner"}
+            Dim form As New MultipartFormDataContent()
+            For Each hidden As String In {"__VIEWSTATE", "__EVENTVALIDATION"}
+                form.Add(New StringContent(Regex.Match(page, "id=""" & hidden & """ value=""([^""]*)""").Groups(1).Value), hidden)
+            Next
+            For Each field As KeyValuePair(Of String, String) In fields
+                form.Add(New StringContent(field.Value), field.Key)
+            Next
+            Dim file As New ByteArrayContent(If(fileName = "", New Byte() {}, png))
+            file.Headers.ContentDisposition = New Net.Http.Headers.ContentDispositionHeaderValue("form-data") With {.Name = """fuBanner""", .FileName = """" & fileName & """"}
+            form.Add(file)
+            Assert.True(client.PostAsync("AdvertisementUpload.aspx", form).Result.IsSuccessStatusCode)
         Next
-        form.Add(New ByteArrayContent(png), "fuBanner", "banner.png")
-        Assert.True(client.PostAsync("AdvertisementUpload.aspx", form).Result.IsSuccessStatusCode)
+        Assert.Single(advertisements.GetAllFromdnc_Advertisement().FindAll(Function(a) a.AdvertiserID = advertiser.ID))
 
         Dim ad As pelrodor_Advertisement = advertisements.GetAllFromdnc_Advertisement().FindLast(Function(a) a.AdvertiserID = advertiser.ID)
         Assert.Equal({"Uploaded", "Uploaded banner", "http://example.invalid/uploaded"}, {ad.Name, ad.AlternateText, ad.URL})
