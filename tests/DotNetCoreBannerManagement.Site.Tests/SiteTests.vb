@@ -63,9 +63,8 @@ Public Class SiteTests
             form.Add(file)
             Assert.True(client.PostAsync("AdvertisementUpload.aspx", form).Result.IsSuccessStatusCode)
         Next
-        Assert.Single(advertisements.GetAllFromdnc_Advertisement().FindAll(Function(a) a.AdvertiserID = advertiser.ID))
 
-        Dim ad As pelrodor_Advertisement = advertisements.GetAllFromdnc_Advertisement().FindLast(Function(a) a.AdvertiserID = advertiser.ID)
+        Dim ad As pelrodor_Advertisement = Assert.Single(advertisements.GetAllFromdnc_Advertisement().FindAll(Function(a) a.AdvertiserID = advertiser.ID))
         Assert.Equal({"Uploaded", "Uploaded banner", "http://example.invalid/uploaded"}, {ad.Name, ad.AlternateText, ad.URL})
         Assert.Equal(New Date(2020, 2, 1), ad.startDate.Value)
         Assert.Equal(New Date(2030, 12, 31), ad.EndDate.Value)
