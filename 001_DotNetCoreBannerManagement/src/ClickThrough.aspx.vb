@@ -11,9 +11,9 @@ Partial Public Class ClickThrough
         Dim advertisementID As Integer
         If Integer.TryParse(Request.QueryString("AdvertisementID"), advertisementID) Then
 
-            Dim impressionManager As DotNetCore.BannerManagement.BLL.ClickThroughManager = New DotNetCore.BannerManagement.BLL.ClickThroughManager()
+            Dim clickThroughManager As DotNetCore.BannerManagement.BLL.ClickThroughManager = New DotNetCore.BannerManagement.BLL.ClickThroughManager()
 
-            impressionManager.InsertClickThrough(advertisementID)
+            clickThroughManager.InsertClickThrough(advertisementID)
 
             Dim manager As DotNetCore.BannerManagement.BLL.AdvertisementManager = New DotNetCore.BannerManagement.BLL.AdvertisementManager()
 
