@@ -38,13 +38,7 @@ Partial Public Class AdvertisementUpload
     Protected Sub btnUpload_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload.Click
 
 
-        If Not Me.fuBanner.HasFile Then
-        Else
-
-            Dim Path As String = fuBanner.PostedFile.FileName
-            Dim Ext As String = Path.Substring(Path.LastIndexOf(".") + 1)
-
-            Ext = Ext.ToLower().Replace(".", "")
+        If Me.fuBanner.HasFile Then
 
             Dim fileSize As Integer = Convert.ToInt32(fuBanner.PostedFile.InputStream.Length)
             Dim imgData As Byte() = New Byte(fileSize - 1) {}
