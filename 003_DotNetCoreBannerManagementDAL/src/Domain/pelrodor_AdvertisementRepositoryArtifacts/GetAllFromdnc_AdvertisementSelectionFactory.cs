@@ -20,12 +20,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 		/// </summary>
 		public DbCommand ConstructSelectCommand(Database  db, NullableIdentity nullableIdentity)
 		{
-			DbCommand command = null;
-			
-			command = db.GetStoredProcCommand("dbo.GetAllFromdnc_Advertisement");
-			
-
-			return command;
+			return db.GetStoredProcCommand("dbo.GetAllFromdnc_Advertisement");
 		}
 		
 		#endregion

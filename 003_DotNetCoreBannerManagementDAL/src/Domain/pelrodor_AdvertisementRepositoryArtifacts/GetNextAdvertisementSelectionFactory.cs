@@ -13,11 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
     {
         public DbCommand ConstructSelectCommand(Database db, NullableIdentity nullableIdentity)
         {
-            DbCommand selectCommand;
-
-            selectCommand = db.GetStoredProcCommand("dbo.GetNextAdvertisement");
-
-            return selectCommand;
+            return db.GetStoredProcCommand("dbo.GetNextAdvertisement");
         }
 
         /// <summary>

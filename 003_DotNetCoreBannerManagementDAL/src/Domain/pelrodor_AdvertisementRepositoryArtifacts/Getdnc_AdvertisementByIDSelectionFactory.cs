@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
     {
         public DbCommand ConstructSelectCommand(Database db, int iD)
         {
-            DbCommand selectCommand;
-
-            selectCommand = db.GetStoredProcCommand("dbo.Getdnc_AdvertisementByID");
+            DbCommand selectCommand = db.GetStoredProcCommand("dbo.Getdnc_AdvertisementByID");
 
             db.AddInParameter(selectCommand, "iD", DbType.Int32, iD);
 

@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
     {
         public DbCommand ConstructDeleteCommand(Database db, int iD)
         {
-            DbCommand deleteCommand;
-
-            deleteCommand = db.GetStoredProcCommand("dbo.Deletednc_Advertisement");
+            DbCommand deleteCommand = db.GetStoredProcCommand("dbo.Deletednc_Advertisement");
             
             db.AddInParameter(deleteCommand, "iD", DbType.Int32, iD);
 

@@ -68,8 +68,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 		{
 			// The cast throws if the procedure left iD as DBNull. This must run after the command
 			// has executed.
-			int parameterID = (int)db.GetParameterValue(command, "iD");
-			pelrodor_Advertisement.ID = parameterID;
+			pelrodor_Advertisement.ID = (int)db.GetParameterValue(command, "iD");
 		}
 		
 		#endregion

@@ -31,16 +31,13 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 
         public System.Collections.Generic.List<pelrodor_Advertisement> GetAllFromdnc_Advertisement()
         {
-            ISelectionFactory<NullableIdentity> factory;
-            NullableIdentity nullableIdentity;
-
-            factory = new GetAllFromdnc_AdvertisementSelectionFactory();
+            ISelectionFactory<NullableIdentity> factory = new GetAllFromdnc_AdvertisementSelectionFactory();
 
             try
             {
-                nullableIdentity = new NullableIdentity();
+                NullableIdentity nullableIdentity = new NullableIdentity();
 
-                return Find<NullableIdentity>(factory, new GetAllFromdnc_AdvertisementFactory(), nullableIdentity);
+                return Find(factory, new GetAllFromdnc_AdvertisementFactory(), nullableIdentity);
             }
             catch (System.Data.SqlClient.SqlException ex)
             {
@@ -53,13 +50,11 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 
         public pelrodor_Advertisement Getdnc_AdvertisementByID(int iD)
         {
-            ISelectionFactory<int> factory;
-            
-            factory = new Getdnc_AdvertisementByIDSelectionFactory();
+            ISelectionFactory<int> factory = new Getdnc_AdvertisementByIDSelectionFactory();
 
             try
             {
-                return FindOne<int>(factory, new Getdnc_AdvertisementByIDFactory(), iD);
+                return FindOne(factory, new Getdnc_AdvertisementByIDFactory(), iD);
             }
             catch (System.Data.SqlClient.SqlException ex)
             {
@@ -73,19 +68,16 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 
         public pelrodor_Advertisement GetNextAdvertisement()
         {
-            ISelectionFactory<NullableIdentity> factory;
-            NullableIdentity nullableIdentity;
-
-            factory = new GetNextAdvertisementSelectionFactory();
+            ISelectionFactory<NullableIdentity> factory = new GetNextAdvertisementSelectionFactory();
 
             try
             {
-                nullableIdentity = new NullableIdentity();
+                NullableIdentity nullableIdentity = new NullableIdentity();
 
                 // The stored procedure alone decides which advertisement comes next; no
                 // parameter is sent, and the NullableIdentity exists only to satisfy the
                 // selection factory signature.
-                return FindOne<NullableIdentity>(factory, new GetNextAdvertisementFactory(), nullableIdentity);
+                return FindOne(factory, new GetNextAdvertisementFactory(), nullableIdentity);
             }
             catch (System.Data.SqlClient.SqlException ex)
             {
@@ -99,9 +91,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 
         public void Add(pelrodor_Advertisement pelrodor_Advertisement)
         {
-            pelrodor_AdvertisementInsertFactory insertFactory;
-            
-            insertFactory = new pelrodor_AdvertisementInsertFactory();
+            pelrodor_AdvertisementInsertFactory insertFactory = new pelrodor_AdvertisementInsertFactory();
 
             try
             {
@@ -115,9 +105,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 
         public void Remove(int iD)
         {
-            IDeleteFactory<int> deleteFactory;
-            
-            deleteFactory = new pelrodor_AdvertisementDeleteFactory();
+            IDeleteFactory<int> deleteFactory = new pelrodor_AdvertisementDeleteFactory();
 
             try
             {
@@ -131,9 +119,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
 
         public void Save(pelrodor_Advertisement pelrodor_Advertisement)
         {
-            pelrodor_AdvertisementUpdateFactory updateFactory;
-            
-            updateFactory = new pelrodor_AdvertisementUpdateFactory();
+            pelrodor_AdvertisementUpdateFactory updateFactory = new pelrodor_AdvertisementUpdateFactory();
 
             try
             {
@@ -153,9 +139,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
                 {
                     case 1:
                         {
-                            string[] parts;
-
-                            parts = ex.Errors[0].Message.Split(':');
+                            string[] parts = ex.Errors[0].Message.Split(':');
                             throw new RepositoryValidationException(mapper.MapDbParameterToBusinessEntityProperty(parts[0]), parts[1], ex);
                         }
 

@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertisementRepositor
     {
         public DbCommand ConstructUpdateCommand(Database db, pelrodor_Advertisement pelrodor_Advertisement)
         {
-            DbCommand updateCommand;
-
-            updateCommand = db.GetStoredProcCommand("dbo.Updatednc_Advertisement");
+            DbCommand updateCommand = db.GetStoredProcCommand("dbo.Updatednc_Advertisement");
             
             db.AddInParameter(updateCommand, "active", DbType.Boolean, pelrodor_Advertisement.Active);
             db.AddInParameter(updateCommand, "advertiserID", DbType.Int32, pelrodor_Advertisement.AdvertiserID);

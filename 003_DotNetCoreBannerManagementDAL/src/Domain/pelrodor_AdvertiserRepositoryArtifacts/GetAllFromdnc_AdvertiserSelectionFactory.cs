@@ -13,11 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
     {
         public DbCommand ConstructSelectCommand(Database db, NullableIdentity nullableIdentity)
         {
-            DbCommand selectCommand;
-
-            selectCommand = db.GetStoredProcCommand("dbo.GetAllFromdnc_Advertiser");
-
-            return selectCommand;
+            return db.GetStoredProcCommand("dbo.GetAllFromdnc_Advertiser");
         }
 
         /// <summary>

@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
     {
         public DbCommand ConstructDeleteCommand(Database db, int iD)
         {
-            DbCommand deleteCommand;
-
-            deleteCommand = db.GetStoredProcCommand("dbo.Deletednc_Advertiser");
+            DbCommand deleteCommand = db.GetStoredProcCommand("dbo.Deletednc_Advertiser");
             
             db.AddInParameter(deleteCommand, "iD", DbType.Int32, iD);
 

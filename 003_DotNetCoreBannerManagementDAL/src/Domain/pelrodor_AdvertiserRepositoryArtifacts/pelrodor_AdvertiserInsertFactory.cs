@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
     {
         public DbCommand ConstructInsertCommand(Database db, pelrodor_Advertiser pelrodor_Advertiser)
         {
-            DbCommand insertCommand;
-
-            insertCommand = db.GetStoredProcCommand("dbo.Insertdnc_Advertiser");
+            DbCommand insertCommand = db.GetStoredProcCommand("dbo.Insertdnc_Advertiser");
 
             // The new identity comes back through this output parameter, and SetNewID reads it
             // once the command has run.
@@ -31,12 +29,9 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
 
         public void SetNewID(Database db, DbCommand command, pelrodor_Advertiser pelrodor_Advertiser)
         {
-            int newItemID;
-
             // The unboxing cast assumes the procedure always sets iD; a DBNull value would
             // throw InvalidCastException.
-            newItemID = (int)db.GetParameterValue(command, "iD");
-            pelrodor_Advertiser.ID = newItemID;
+            pelrodor_Advertiser.ID = (int)db.GetParameterValue(command, "iD");
         }
 
         /// <summary>

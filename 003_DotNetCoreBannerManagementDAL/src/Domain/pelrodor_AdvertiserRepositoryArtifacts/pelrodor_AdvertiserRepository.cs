@@ -25,16 +25,13 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
 
         public System.Collections.Generic.List<pelrodor_Advertiser> GetAllFromdnc_Advertiser()
         {
-            ISelectionFactory<NullableIdentity> factory;
-            NullableIdentity nullableIdentity;
-
-            factory = new GetAllFromdnc_AdvertiserSelectionFactory();
+            ISelectionFactory<NullableIdentity> factory = new GetAllFromdnc_AdvertiserSelectionFactory();
 
             try
             {
-                nullableIdentity = new NullableIdentity();
+                NullableIdentity nullableIdentity = new NullableIdentity();
 
-                return Find<NullableIdentity>(factory, new GetAllFromdnc_AdvertiserFactory(), nullableIdentity);
+                return Find(factory, new GetAllFromdnc_AdvertiserFactory(), nullableIdentity);
             }
             catch (System.Data.SqlClient.SqlException ex)
             {
@@ -47,9 +44,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
 
         public void Add(pelrodor_Advertiser pelrodor_Advertiser)
         {
-            pelrodor_AdvertiserInsertFactory insertFactory;
-            
-            insertFactory = new pelrodor_AdvertiserInsertFactory();
+            pelrodor_AdvertiserInsertFactory insertFactory = new pelrodor_AdvertiserInsertFactory();
 
             try
             {
@@ -63,9 +58,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
 
         public void Remove(int iD)
         {
-            IDeleteFactory<int> deleteFactory;
-            
-            deleteFactory = new pelrodor_AdvertiserDeleteFactory();
+            IDeleteFactory<int> deleteFactory = new pelrodor_AdvertiserDeleteFactory();
 
             try
             {
@@ -79,9 +72,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
 
         public void Save(pelrodor_Advertiser pelrodor_Advertiser)
         {
-            pelrodor_AdvertiserUpdateFactory updateFactory;
-            
-            updateFactory = new pelrodor_AdvertiserUpdateFactory();
+            pelrodor_AdvertiserUpdateFactory updateFactory = new pelrodor_AdvertiserUpdateFactory();
 
             try
             {
@@ -101,9 +92,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_AdvertiserRepositoryAr
                 {
                     case 1:
                         {
-                            string[] parts;
-
-                            parts = ex.Errors[0].Message.Split(':');
+                            string[] parts = ex.Errors[0].Message.Split(':');
                             throw new RepositoryValidationException(mapper.MapDbParameterToBusinessEntityProperty(parts[0]), parts[1], ex);
                         }
 

@@ -13,13 +13,9 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ClickThroughRepository
     {
         public pelrodor_ClickThrough Construct(IDataReader reader)
         {
-            pelrodor_ClickThrough pelrodor_ClickThrough;
+            pelrodor_ClickThrough pelrodor_ClickThrough = new pelrodor_ClickThrough();
 
-            pelrodor_ClickThrough = new pelrodor_ClickThrough();
-
-            int advertisementIDColumn;
-
-            advertisementIDColumn = reader.GetOrdinal("AdvertisementID");
+            int advertisementIDColumn = reader.GetOrdinal("AdvertisementID");
 
             // Columns holding NULL are skipped, so the property keeps the default set by the
             // constructor.
@@ -28,9 +24,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ClickThroughRepository
                 pelrodor_ClickThrough.AdvertisementID = reader.GetInt32(advertisementIDColumn);
             }
 
-            int clickThroughColumn;
-
-            clickThroughColumn = reader.GetOrdinal("ClickThrough");
+            int clickThroughColumn = reader.GetOrdinal("ClickThrough");
 
             if (!reader.IsDBNull(clickThroughColumn))
             {

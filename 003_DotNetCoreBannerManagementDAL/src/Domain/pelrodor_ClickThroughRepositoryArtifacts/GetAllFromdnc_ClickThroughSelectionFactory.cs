@@ -19,12 +19,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ClickThroughRepository
 		/// </summary>
 		public DbCommand ConstructSelectCommand(Database  db, NullableIdentity nullableIdentity)
 		{
-			DbCommand command = null;
-			
-			command = db.GetStoredProcCommand("dbo.GetAllFromdnc_ClickThrough");
-			
-
-			return command;
+			return db.GetStoredProcCommand("dbo.GetAllFromdnc_ClickThrough");
 		}
 		
 		#endregion

@@ -20,12 +20,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImageRepositoryArtifac
 		/// </summary>
 		public DbCommand ConstructSelectCommand(Database  db, NullableIdentity nullableIdentity)
 		{
-			DbCommand command = null;
-			
-			command = db.GetStoredProcCommand("dbo.GetAllFromdnc_Image");
-			
-
-			return command;
+			return db.GetStoredProcCommand("dbo.GetAllFromdnc_Image");
 		}
 		
 		#endregion

@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImageRepositoryArtifac
     {
         public DbCommand ConstructSelectCommand(Database db, int iD)
         {
-            DbCommand selectCommand;
-
-            selectCommand = db.GetStoredProcCommand("dbo.Getdnc_ImageByID");
+            DbCommand selectCommand = db.GetStoredProcCommand("dbo.Getdnc_ImageByID");
 
             db.AddInParameter(selectCommand, "iD", DbType.Int32, iD);
 

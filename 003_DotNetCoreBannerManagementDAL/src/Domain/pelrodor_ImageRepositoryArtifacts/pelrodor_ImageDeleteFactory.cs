@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImageRepositoryArtifac
     {
         public DbCommand ConstructDeleteCommand(Database db, int iD)
         {
-            DbCommand deleteCommand;
-
-            deleteCommand = db.GetStoredProcCommand("dbo.Deletednc_Image");
+            DbCommand deleteCommand = db.GetStoredProcCommand("dbo.Deletednc_Image");
             
             db.AddInParameter(deleteCommand, "iD", DbType.Int32, iD);
 

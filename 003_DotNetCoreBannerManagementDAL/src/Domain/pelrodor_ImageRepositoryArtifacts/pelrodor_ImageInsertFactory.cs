@@ -50,8 +50,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImageRepositoryArtifac
 		{
 			// This reads the output parameter declared in ConstructInsertCommand; the value is
 			// DBNull until the command runs.
-			int parameterID = (int)db.GetParameterValue(command, "iD");
-			pelrodor_Image.ID = parameterID;
+			pelrodor_Image.ID = (int)db.GetParameterValue(command, "iD");
 		}
 		
 		#endregion

@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImageRepositoryArtifac
     {
         public DbCommand ConstructUpdateCommand(Database db, pelrodor_Image pelrodor_Image)
         {
-            DbCommand updateCommand;
-
-            updateCommand = db.GetStoredProcCommand("dbo.Updatednc_Image");
+            DbCommand updateCommand = db.GetStoredProcCommand("dbo.Updatednc_Image");
             
             // Leaving out a null content type or name lets the procedure's default apply.
             if (pelrodor_Image.ContentType != null)

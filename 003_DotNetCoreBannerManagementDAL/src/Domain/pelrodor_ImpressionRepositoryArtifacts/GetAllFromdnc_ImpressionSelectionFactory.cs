@@ -16,11 +16,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImpressionRepositoryAr
     {
         public DbCommand ConstructSelectCommand(Database db, NullableIdentity nullableIdentity)
         {
-            DbCommand selectCommand;
-
-            selectCommand = db.GetStoredProcCommand("dbo.GetAllFromdnc_Impression");
-
-            return selectCommand;
+            return db.GetStoredProcCommand("dbo.GetAllFromdnc_Impression");
         }
 
         /// <summary>

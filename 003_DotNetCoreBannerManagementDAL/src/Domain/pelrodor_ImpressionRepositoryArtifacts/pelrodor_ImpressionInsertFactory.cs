@@ -13,9 +13,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImpressionRepositoryAr
     {
         public DbCommand ConstructInsertCommand(Database db, pelrodor_Impression pelrodor_Impression)
         {
-            DbCommand insertCommand;
-
-            insertCommand = db.GetStoredProcCommand("dbo.Insertdnc_Impression");
+            DbCommand insertCommand = db.GetStoredProcCommand("dbo.Insertdnc_Impression");
             
             db.AddInParameter(insertCommand, "advertisementID", DbType.Int32, pelrodor_Impression.AdvertisementID);
             // The impression timestamp comes from the entity, not from the database clock.

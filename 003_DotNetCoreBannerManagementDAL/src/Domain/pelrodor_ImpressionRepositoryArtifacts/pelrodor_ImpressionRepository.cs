@@ -30,16 +30,13 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImpressionRepositoryAr
 
         public System.Collections.Generic.List<pelrodor_Impression> GetAllFromdnc_Impression()
         {
-            ISelectionFactory<NullableIdentity> factory;
-            NullableIdentity nullableIdentity;
-
-            factory = new GetAllFromdnc_ImpressionSelectionFactory();
+            ISelectionFactory<NullableIdentity> factory = new GetAllFromdnc_ImpressionSelectionFactory();
 
             try
             {
-                nullableIdentity = new NullableIdentity();
+                NullableIdentity nullableIdentity = new NullableIdentity();
 
-                return Find<NullableIdentity>(factory, new GetAllFromdnc_ImpressionFactory(), nullableIdentity);
+                return Find(factory, new GetAllFromdnc_ImpressionFactory(), nullableIdentity);
             }
             catch (System.Data.SqlClient.SqlException ex)
             {
@@ -53,9 +50,7 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImpressionRepositoryAr
 
         public void Add(pelrodor_Impression pelrodor_Impression)
         {
-            pelrodor_ImpressionInsertFactory insertFactory;
-            
-            insertFactory = new pelrodor_ImpressionInsertFactory();
+            pelrodor_ImpressionInsertFactory insertFactory = new pelrodor_ImpressionInsertFactory();
 
             try
             {
@@ -81,14 +76,12 @@ namespace DotNetCore.BannerManagement.DAL.Domain.pelrodor_ImpressionRepositoryAr
                 {
                     case 1:
                         {
-                            string[] parts;
-
                             // A state 1 message must read "parameterName:reason", for example
                             // "advertisementID:does not exist" gives parts "advertisementID"
                             // and "does not exist". A message without a colon leaves parts
                             // with one element, so parts[1] throws IndexOutOfRangeException. A
                             // reason that itself holds a colon is cut off at that colon.
-                            parts = ex.Errors[0].Message.Split(':');
+                            string[] parts = ex.Errors[0].Message.Split(':');
                             // The parameter name is turned back into the entity property name
                             // by the factory that built the command, so the validation error
                             // names the property the caller set. A name the mapper does not
