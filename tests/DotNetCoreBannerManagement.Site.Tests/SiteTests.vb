@@ -69,7 +69,7 @@ Public Class SiteTests
         Assert.Equal(New Date(2020, 2, 1), ad.startDate.Value)
         Assert.Equal(New Date(2030, 12, 31), ad.EndDate.Value)
         Assert.True(ad.Active)
-        Dim img As pelrodor_Image = New pelrodor_ImageRepository("BannerManagement").Getdnc_ImageByID(advertisements.Getdnc_AdvertisementByID(ad.ID).ImageID)
+        Dim img As pelrodor_Image = New pelrodor_ImageRepository("BannerManagement").Getdnc_ImageByID(ad.ImageID)
         Assert.Equal(png, img.Image)
         Assert.Equal({"image/png", "3", "2"}, {img.ContentType, img.Width.ToString(), img.Height.ToString()})
     End Sub
